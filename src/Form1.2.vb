@@ -21,8 +21,6 @@ Partial Public Class Form1
 #Region "プロパティとか"
     Dim RclickDGV As DataGridView
 
-    Public Const WM_CLOSE As Integer = &H10
-
 #End Region
 
 #Region "バックグラウンドタスク　TextLink"

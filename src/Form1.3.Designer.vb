@@ -60,6 +60,6 @@ Partial Class Form1
     Friend WithEvents Lbl_CadState2 As Label
     Friend WithEvents TextBox1 As TextBox
     Friend WithEvents ProgressBar2 As ProgressBar
-    Friend WithEvents DGV_DXFout As Class_DGVPlus
+    Friend WithEvents DGV_DXFout As DoubleBufferingDataGridView
     Friend WithEvents DGV_Seachtext As DoubleBufferingDataGridView
 End Class

@@ -10,9 +10,9 @@ Imports System.Runtime.InteropServices
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 #Disable Warning IDE0051
-    Dim appSettings As App_Settings
+    Dim appSettings As New App_Settings
 
-    Dim fileName As String
+    Dim fileName As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Settings.xml")
     Private Const WM_COPYDATA As UInt32 = 74
     Public Const WM_CLOSE As Integer = 16
     Private AcadMainHandle As IntPtr
@@ -334,11 +334,11 @@ Partial Public Class Form1
             SaveXml()
         End If
     End Sub
-    Private Sub UpDater()
+    Private Sub UpDater() Handles Btn_UpDate.Click
         ' With no handler on CheckForUpdateEvent, AutoUpdater.NET shows its own update dialog
         ' instead of calling OnCheckForUpdate.
         RemoveHandler AutoUpdaterDotNET.AutoUpdater.CheckForUpdateEvent, AddressOf OnCheckForUpdate
-        AutoUpdaterDotNET.AutoUpdater.Start("https://updates.example/App/ClickGet/Version.xml")
+        AutoUpdaterDotNET.AutoUpdater.Start(appSettings.UpdateUrl)
         AutoUpdaterDotNET.AutoUpdater.ReportErrors = True
     End Sub
 
@@ -346,11 +346,11 @@ Partial Public Class Form1
         If Not args Is Nothing Then
             If (args.IsUpdateAvailable) Then
 
-                ' UI スレッドのDispatcher を取得して処理をキューにいれる
-                System.Windows.Threading.Dispatcher.CurrentDispatcher.Invoke(Sub()
-                                                                                 UpdateTextBlock.Text = "新しいバージョンが利用可能です。"
-                                                                                 Me.UpdateTextBlock.ForeColor = System.Drawing.Color.Red
-                                                                             End Sub)
+                ' UI スレッドで処理を実行する
+                Me.Invoke(Sub()
+                              UpdateTextBlock.Text = "新しいバージョンが利用可能です。"
+                              Me.UpdateTextBlock.ForeColor = System.Drawing.Color.Red
+                          End Sub)
                 Btn_UpDate.Enabled = True
             End If
         End If

@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class Form1
     Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     ''' <summary>
     ''' Required method for Designer support - do not modify
@@ -107,7 +123,7 @@ Partial Class Form1
         Chk_AutoWidth = New CheckBox()
         Chk_SaveAs = New CheckBox()
         Chk_CadOpen = New CheckBox()
-        DGV_DXFout = New Class_DGVPlus()
+        DGV_DXFout = New DoubleBufferingDataGridView()
         ToolStrip2 = New ToolStrip()
         Btn_Paste = New ToolStripButton()
         Btn_Clear = New ToolStripButton()
@@ -1668,6 +1684,10 @@ Partial Class Form1
         Panel7.Name = "Panel7"
         Panel7.Size = New Size(1295, 5)
         Panel7.TabIndex = 4
+        ' 
+        ' Timer1
+        ' 
+        Timer1.Enabled = True
         ' 
         ' Form1
         ' 

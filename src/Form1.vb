@@ -25,7 +25,7 @@ Partial Public Class Form1
     Friend WithEvents PictureBox11 As PictureBox
     Friend WithEvents Label2 As Label
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs)
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         'DXFフォルダの有無確認
         If IO.Directory.Exists(System.AppDomain.CurrentDomain.BaseDirectory & "\DXF") = False Then
@@ -74,12 +74,12 @@ Partial Public Class Form1
         Txt_Version.Text = fileInfo.LastWriteTime.ToString("yyyy/MM/dd") & "  Ver." & Ver.ToString()
 
         'アップデータ開始
-        AutoUpdater.Start("https://updates.example/App/ClickGet/Version.xml")
+        AutoUpdater.Start(appSettings.UpdateUrl)
         AddHandler AutoUpdater.CheckForUpdateEvent, AddressOf OnCheckForUpdate
 
 
     End Sub
-    Private Sub Form1_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub Form1_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         AppSettings_save()
     End Sub
 
@@ -119,7 +119,7 @@ Partial Public Class Form1
         SaveXml()
     End Sub
 
-    Private Sub Form1_Activated(sender As Object, e As EventArgs)
+    Private Sub Form1_Activated(sender As Object, e As EventArgs) Handles MyBase.Activated
         Fresh()
     End Sub
 
@@ -145,6 +145,35 @@ Partial Public Class Form1
         ' Returning True keeps enumerating. A later matching window overwrites the handle, so the
         ' last match wins and the list holds one entry.
         Return True
+    End Function
+
+    'CADのウィンドウと、そのコマンドライン・コントロール・コマンドテキストのハンドルを取得する
+    Private Sub Fresh()
+        EnumWindows(AddressOf EnumWindowCallBack, IntPtr.Zero)
+        Dim hWnd As IntPtr = FindChild(New IntPtr(Long.Parse(Lbl_Cadapp.Text)), "コマンドライン", Lbl_CommandLine, Lst_CommandLine)
+        hWnd = FindChild(hWnd, Nothing, Lbl_Control1, Lst_Control1)
+        FindChild(hWnd, Nothing, Lbl_Control2, Lst_Control2)
+    End Sub
+
+    ' The first child window of parent titled caption (Nothing: any title), shown in lbl and lst.
+    ' With none found, lbl shows 000000.
+    Private Function FindChild(parent As IntPtr, caption As String, lbl As Label, lst As ListBox) As IntPtr
+        Dim found As IntPtr = IntPtr.Zero
+        Dim title As String = ""
+        If parent <> IntPtr.Zero Then
+            EnumChildWindows(parent, Function(hWnd, lparam)
+                                         Dim tsb As New StringBuilder(GetWindowTextLength(hWnd) + 1)
+                                         GetWindowText(hWnd, tsb, tsb.Capacity)
+                                         If caption IsNot Nothing AndAlso tsb.ToString() <> caption Then Return True
+                                         found = hWnd
+                                         title = tsb.ToString()
+                                         Return False
+                                     End Function, IntPtr.Zero)
+        End If
+        lbl.Text = If(found = IntPtr.Zero, "000000", found.ToString())
+        lst.Items.Clear()
+        If found <> IntPtr.Zero Then lst.Items.Add(title)
+        Return found
     End Function
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
