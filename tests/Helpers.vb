@@ -1,0 +1,106 @@
+Imports System.Threading
+Imports System.Xml.Serialization
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Each test starts Form1 as the program does (its default instance, shown) and closes it at the end.
+Public MustInherit Class FormTest
+    Implements IDisposable
+
+    Public Shared ReadOnly Here As String = AppDomain.CurrentDomain.BaseDirectory
+    Public Shared ReadOnly SettingsFile As String = Path.Combine(Here, "Settings.xml")
+    Protected Form As Form1
+
+    ' Writes the settings file; the update check reads a file that isn't there unless told otherwise.
+    Protected Shared Sub WriteSettings(settings As App_Settings)
+        If settings.UpdateUrl = New App_Settings().UpdateUrl Then settings.UpdateUrl = New Uri(Path.Combine(Here, "no-such-Version.xml")).AbsoluteUri
+        Using writer As New StreamWriter(SettingsFile)
+            Call New XmlSerializer(GetType(App_Settings)).Serialize(writer, settings)
+        End Using
+    End Sub
+
+    Protected Function StartForm(Optional settings As App_Settings = Nothing) As Form1
+        WriteSettings(If(settings, New App_Settings With {.Cadver = "2024"}))
+        Return Restart()
+    End Function
+
+    ' Starts with the settings file as it is
+    Protected Function Restart() As Form1
+        ' As under Application.Run, awaits and the updater answer on this UI thread.
+        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        ' A new program: no update handler left by an earlier form, no errors reported
+        AutoUpdaterDotNET.AutoUpdater.ReportErrors = False
+        GetType(AutoUpdaterDotNET.AutoUpdater).GetField("CheckForUpdateEventEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
+        Form = Global.ClickGET.My.MyProject.Forms.Form1
+        Form.Show()
+        Pump(300)
+        Return Form
+    End Function
+
+    Public Shared Sub Pump(milliseconds As Integer)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While Now < until
+    End Sub
+
+    Public Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 10)
+        Dim until As Date = Now.AddSeconds(seconds)
+        While Not condition()
+            If Now > until Then Throw New TimeoutException()
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+    End Sub
+
+    ' Answers the next modal dialog (a message box or a file dialog) from a timer, as a user would.
+    Public Shared Sub Answer(action As Action(Of Form))
+        Dim timer As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
+                                   If dialog Is Nothing Then Return
+                                   timer.Dispose()
+                                   action(dialog)
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ' The text of a Mono message box
+    Public Shared Function MessageText(dialog As Form) As String
+        Return CStr(dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog))
+    End Function
+
+    ' Types a file name into a Mono file dialog and presses Open or Save
+    Public Shared Sub ChooseFile(dialog As Form, file As String)
+        dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+        DirectCast(dialog.AcceptButton, Button).PerformClick()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Form IsNot Nothing AndAlso Not Form.IsDisposed Then Form.Close()
+        Pump(50)
+    End Sub
+End Class
+
+' Window folders for the user32 stand-in, in a folder of their own
+Public Class CadWindows
+    Implements IDisposable
+
+    Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "user32-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(Root)
+        Environment.SetEnvironmentVariable("USER32_WINDOWS", Root)
+    End Sub
+
+    Public Sub Make(handle As Integer, text As String, parent As Integer)
+        Directory.CreateDirectory(Path.Combine(Root, CStr(handle)))
+        File.WriteAllText(Path.Combine(Root, CStr(handle), "text"), text)
+        If parent <> 0 Then File.WriteAllText(Path.Combine(Root, CStr(handle), "parent"), CStr(parent))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Directory.Exists(Root) Then Directory.Delete(Root, True)
+    End Sub
+End Class
