@@ -241,4 +241,26 @@ Public Class DoubleBufferingDataGridView
         Me.DoubleBuffered = True
     End Sub
 
+    ' When DataSource changes (to a sorted DataView of the table, say), .NET keeps each bound column
+    ' whose field is bound again, with its style, width and header; Mono makes the columns anew.
+    ' The columns removed on the way wait here to lend theirs to the new ones.
+    Private ReadOnly removedColumns As New Dictionary(Of String, DataGridViewColumn)
+
+    Protected Overrides Sub OnColumnRemoved(e As DataGridViewColumnEventArgs)
+        If e.Column.DataPropertyName <> "" Then removedColumns(e.Column.DataPropertyName) = e.Column
+        MyBase.OnColumnRemoved(e)
+    End Sub
+
+    Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
+        For Each column As DataGridViewColumn In Columns
+            If removedColumns.ContainsKey(column.DataPropertyName) Then
+                column.DefaultCellStyle = removedColumns(column.DataPropertyName).DefaultCellStyle
+                column.Width = removedColumns(column.DataPropertyName).Width
+                column.HeaderText = removedColumns(column.DataPropertyName).HeaderText
+            End If
+        Next
+        removedColumns.Clear()
+        MyBase.OnDataSourceChanged(e)
+    End Sub
+
 End Class

@@ -77,6 +77,43 @@ Public MustInherit Class FormTest
         DirectCast(dialog.AcceptButton, Button).PerformClick()
     End Sub
 
+    ' Writes an R12 DXF in Shift-JIS of the given entities, each "TYPE|code|value|code|value…"
+    Public Shared Function WriteDxf(ParamArray entities As String()) As String
+        Dim file As String = Path.Combine(Here, "drawing.dxf")
+        Dim lines As New List(Of String) From {"0", "SECTION", "2", "HEADER", "9", "$ACADVER", "1", "AC1009", "9", "$DWGCODEPAGE", "3", "ANSI_932", "0", "ENDSEC", "0", "SECTION", "2", "ENTITIES"}
+        For Each entity As String In entities
+            lines.Add("0")
+            lines.AddRange(entity.Split("|"c))
+        Next
+        lines.AddRange({"0", "ENDSEC", "0", "EOF"})
+        IO.File.WriteAllLines(file, lines, Text.Encoding.GetEncoding(932))
+        Return file
+    End Function
+
+    ' DXF Load: chooses the file in the dialog and waits for the list of counts
+    Protected Sub LoadDxf(file As String)
+        Answer(Sub(dialog) ChooseFile(dialog, file))
+        Form.Btn_DXFLoad.PerformClick()
+        WaitFor(Function() Form.ListView1.Items(0).SubItems.Count > 1)
+    End Sub
+
+    ' Clicks a type in the list and waits for its table's columns
+    Protected Sub ShowType(index As Integer, ParamArray columns As String())
+        Dim before As Object = Form.DGV_Object.DataSource
+        Form.ListView1.SelectedIndices.Clear()
+        Form.ListView1.Items(index).Selected = True
+        WaitFor(Function() Form.DGV_Object.DataSource IsNot before)
+        Assert.Equal(columns, Form.DGV_Object.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.Name))
+    End Sub
+
+    Protected Function Column(grid As DataGridView, name As String) As String()
+        Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(name).FormattedValue)).ToArray()
+    End Function
+
+    Public Shared Function ReadShiftJis(file As String) As String()
+        Return IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932))
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If Form IsNot Nothing AndAlso Not Form.IsDisposed Then Form.Close()
         Pump(50)
