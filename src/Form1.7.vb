@@ -263,4 +263,15 @@ Public Class DoubleBufferingDataGridView
         MyBase.OnDataSourceChanged(e)
     End Sub
 
+    ' A right click only raises CellMouseDown, as on .NET, so that its handlers decide the current
+    ' cell and the selection; Mono would move the current cell and select it alone.
+    Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+        If e.Button <> MouseButtons.Right Then
+            MyBase.OnMouseDown(e)
+            Return
+        End If
+        Dim hit As HitTestInfo = HitTest(e.X, e.Y)
+        If hit.Type <> DataGridViewHitTestType.None Then OnCellMouseDown(New DataGridViewCellMouseEventArgs(hit.ColumnIndex, hit.RowIndex, e.X - hit.ColumnX, e.Y - hit.RowY, e))
+    End Sub
+
 End Class

@@ -8,6 +8,12 @@ Public MustInherit Class FormTest
     Implements IDisposable
 
     Public Shared ReadOnly Here As String = AppDomain.CurrentDomain.BaseDirectory
+
+    Shared Sub New()
+        ' The test domain's base lacks the trailing "/" that the program's own has under Mono.
+        Dim setup As AppDomainSetup = CType(GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain), AppDomainSetup)
+        If Not Here.EndsWith("/") Then setup.ApplicationBase = Here & "/"
+    End Sub
     Public Shared ReadOnly SettingsFile As String = Path.Combine(Here, "Settings.xml")
     Protected Form As Form1
 
@@ -109,6 +115,11 @@ Public MustInherit Class FormTest
     Protected Function Column(grid As DataGridView, name As String) As String()
         Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(name).FormattedValue)).ToArray()
     End Function
+
+    ' Calls a control's protected On<Event>, as the input that raises the event would
+    Public Shared Sub Raise(control As Control, method As String, e As EventArgs)
+        control.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
+    End Sub
 
     Public Shared Function ReadShiftJis(file As String) As String()
         Return IO.File.ReadAllLines(file, Text.Encoding.GetEncoding(932))
