@@ -263,6 +263,14 @@ Public Class DoubleBufferingDataGridView
         MyBase.OnDataSourceChanged(e)
     End Sub
 
+    ' A row's style inherits the grid's DefaultCellStyle (its ForeColor, say), as on .NET; Mono's
+    ' comes empty, and the row numbers drawn in that colour would not show.
+    Protected Overrides Sub OnRowPostPaint(e As DataGridViewRowPostPaintEventArgs)
+        Dim style As New DataGridViewCellStyle(DefaultCellStyle)
+        style.ApplyStyle(e.InheritedRowStyle)
+        MyBase.OnRowPostPaint(New DataGridViewRowPostPaintEventArgs(Me, e.Graphics, e.ClipBounds, e.RowBounds, e.RowIndex, e.State, e.ErrorText, style, e.IsFirstDisplayedRow, e.IsLastVisibleRow))
+    End Sub
+
     ' A right click only raises CellMouseDown, as on .NET, so that its handlers decide the current
     ' cell and the selection; Mono would move the current cell and select it alone.
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)

@@ -186,4 +186,27 @@ Public Class GridTests
         Next
         XDoTool("keyup ctrl")
     End Sub
+
+    <Fact>
+    Public Sub RowHeadersAreNumberedFromOne()
+        StartForm()
+        Paste("a" & vbCrLf & "b")
+        Dim grid As DataGridView = Form.DGV_DXFout
+        Dim shot As New Drawing.Bitmap(grid.Width, grid.Height)
+        grid.DrawToBitmap(shot, New Drawing.Rectangle(Drawing.Point.Empty, grid.Size))
+        For row As Integer = 0 To 1
+            Dim bounds As Drawing.Rectangle = grid.GetRowDisplayRectangle(row, False)
+            Dim header As New Drawing.Rectangle(bounds.X, bounds.Y, grid.RowHeadersWidth - 4, bounds.Height)
+            Dim expected As New Drawing.Bitmap(grid.Width, grid.Height)
+            Using graphics As Drawing.Graphics = Drawing.Graphics.FromImage(expected)
+                graphics.Clear(shot.GetPixel(header.Right - 3, header.Top + 2))
+                TextRenderer.DrawText(graphics, CStr(row + 1), New Drawing.Font("Meiryo UI", 9.0F), header, Drawing.Color.Black, TextFormatFlags.Right Or TextFormatFlags.VerticalCenter)
+            End Using
+            ' The dark pixels of the header's right half, where the number stands right-aligned
+            Dim ink = Function(image As Drawing.Bitmap) String.Concat(From y In Enumerable.Range(header.Top + 2, header.Height - 4) From x In Enumerable.Range(header.Left + header.Width \ 2, header.Width \ 2 - 2)
+                                                                     Select If(image.GetPixel(x, y).GetBrightness() < 0.5, "#", "."))
+            Assert.Contains("#", ink(expected))
+            Assert.Equal(ink(expected), ink(shot))
+        Next
+    End Sub
 End Class

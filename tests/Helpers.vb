@@ -34,8 +34,9 @@ Public MustInherit Class FormTest
     Protected Function Restart() As Form1
         ' As under Application.Run, awaits and the updater answer on this UI thread.
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-        ' A new program: no update handler left by an earlier form, no errors reported
+        ' A new program: no update handler left by an earlier form, no errors reported, no GET pending
         AutoUpdaterDotNET.AutoUpdater.ReportErrors = False
+        Global.static_lib.Get_Flag = 0
         GetType(AutoUpdaterDotNET.AutoUpdater).GetField("CheckForUpdateEventEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
         Form = Global.ClickGET.My.MyProject.Forms.Form1
         Form.Show()
@@ -60,8 +61,9 @@ Public MustInherit Class FormTest
         End While
     End Sub
 
-    ' Answers the next modal dialog (a message box or a file dialog) from a timer, as a user would.
-    Public Shared Sub Answer(action As Action(Of Form))
+    ' Answers the next modal dialog (a message box or a file dialog) from a timer, as a user would;
+    ' disposing the timer stops waiting.
+    Public Shared Function Answer(action As Action(Of Form)) As Windows.Forms.Timer
         Dim timer As New Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
@@ -70,7 +72,8 @@ Public MustInherit Class FormTest
                                    action(dialog)
                                End Sub
         timer.Start()
-    End Sub
+        Return timer
+    End Function
 
     ' The text of a Mono message box
     Public Shared Function MessageText(dialog As Form) As String
@@ -150,5 +153,36 @@ Public Class CadWindows
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Directory.Exists(Root) Then Directory.Delete(Root, True)
+    End Sub
+End Class
+
+' The IJCAD stand-in on a drawing (Nothing: no file open), with window folders of its own;
+' the objects picked are typed on its console.
+Public Class CadStandIn
+    Implements IDisposable
+
+    Private ReadOnly windows As New CadWindows()
+    Private ReadOnly cad As Process
+
+    Public Sub New(drawing As String)
+        Dim info As New ProcessStartInfo("mono", $"IJCAD.exe {If(drawing Is Nothing, "", $"""{drawing}""")}") With {
+            .WorkingDirectory = FormTest.Here, .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}
+        cad = Process.Start(info)
+        cad.BeginOutputReadLine()
+        FormTest.WaitFor(Function() Directory.GetDirectories(windows.Root).Length = 4)
+    End Sub
+
+    Public Sub Pick(ParamArray numbers As Integer())
+        For Each number As Integer In numbers
+            cad.StandardInput.WriteLine(number)
+        Next
+        cad.StandardInput.WriteLine()
+    End Sub
+
+    ' Ends the stand-in as closing its console does; it removes its windows.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        cad.StandardInput.Close()
+        cad.WaitForExit(10000)
+        windows.Dispose()
     End Sub
 End Class
