@@ -1,7 +1,8 @@
 ' Stand-in for AutoUpdater.NET (not served here), with only what ClickGET calls, written from its
 ' callers. Start reads an update XML, <item><version>…</version><url>…</url></item>, in the
 ' background and answers on the caller's UI thread: through CheckForUpdateEvent when it has a
-' handler, else with its own dialog, which downloads the update, starts it and closes the program.
+' handler, else with its own dialog, which downloads the update (a shell script), starts it and
+' closes the program.
 Imports System.IO
 Imports System.Net
 Imports System.Reflection
@@ -61,7 +62,8 @@ Public Class AutoUpdater
                     Using client As New WebClient()
                         client.DownloadFile(args.DownloadURL, file)
                     End Using
-                    Process.Start(New ProcessStartInfo(file) With {.UseShellExecute = True})
+                    ' The installer this stand-in downloads is a shell script (stubs/update-server).
+                    Process.Start("sh", $"""{file}""")
                     Application.Exit()
                 Catch ex As Exception
                     If ReportErrors Then MessageBox.Show(ex.Message, "更新に失敗しました", MessageBoxButtons.OK, MessageBoxIcon.Error)
