@@ -8,14 +8,14 @@ Public MustInherit Class FormTest
     Implements IDisposable
 
     Public Shared ReadOnly Here As String = AppDomain.CurrentDomain.BaseDirectory
+    Public Shared ReadOnly SettingsFile As String = Path.Combine(Here, "Settings.xml")
+    Protected Form As Form1
 
     Shared Sub New()
         ' The test domain's base lacks the trailing "/" that the program's own has under Mono.
         Dim setup As AppDomainSetup = CType(GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(AppDomain.CurrentDomain), AppDomainSetup)
         If Not Here.EndsWith("/") Then setup.ApplicationBase = Here & "/"
     End Sub
-    Public Shared ReadOnly SettingsFile As String = Path.Combine(Here, "Settings.xml")
-    Protected Form As Form1
 
     ' Writes the settings file; the update check reads a file that isn't there unless told otherwise.
     Protected Shared Sub WriteSettings(settings As App_Settings)
