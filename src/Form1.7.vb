@@ -271,15 +271,38 @@ Public Class DoubleBufferingDataGridView
         MyBase.OnRowPostPaint(New DataGridViewRowPostPaintEventArgs(Me, e.Graphics, e.ClipBounds, e.RowBounds, e.RowIndex, e.State, e.ErrorText, style, e.IsFirstDisplayedRow, e.IsLastVisibleRow))
     End Sub
 
-    ' A right click only raises CellMouseDown, as on .NET, so that its handlers decide the current
-    ' cell and the selection; Mono would move the current cell and select it alone.
+    ' Mono raises CellClick in its mouse-down before the click selects the cell; .NET raises it
+    ' once the clicked cell is the selection. The click waits here until the mouse-down is done.
+    Private inMouseDown As Boolean
+    Private pendingClick As DataGridViewCellEventArgs
+
+    Protected Overrides Sub OnCellClick(e As DataGridViewCellEventArgs)
+        If inMouseDown Then pendingClick = e Else MyBase.OnCellClick(e)
+    End Sub
+
+    ' A right click on a cell only raises CellMouseDown, as on .NET, so that its handlers decide
+    ' the current cell and the selection; Mono would move the current cell and select it alone.
+    ' Mono's CellMouseDown looks its cell up, so a header (index -1) raises nothing.
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
         If e.Button <> MouseButtons.Right Then
+            inMouseDown = True
             MyBase.OnMouseDown(e)
+            inMouseDown = False
+            If pendingClick IsNot Nothing Then MyBase.OnCellClick(pendingClick)
+            pendingClick = Nothing
             Return
         End If
         Dim hit As HitTestInfo = HitTest(e.X, e.Y)
-        If hit.Type <> DataGridViewHitTestType.None Then OnCellMouseDown(New DataGridViewCellMouseEventArgs(hit.ColumnIndex, hit.RowIndex, e.X - hit.ColumnX, e.Y - hit.RowY, e))
+        If hit.Type = DataGridViewHitTestType.Cell Then OnCellMouseDown(New DataGridViewCellMouseEventArgs(hit.ColumnIndex, hit.RowIndex, e.X - hit.ColumnX, e.Y - hit.RowY, e))
+    End Sub
+
+    ' A click on a column header sorts by the left button only, as on .NET; Mono sorts by any.
+    Protected Overrides Sub OnColumnHeaderMouseClick(e As DataGridViewCellMouseEventArgs)
+        Dim column As DataGridViewColumn = Columns(e.ColumnIndex)
+        Dim sortMode As DataGridViewColumnSortMode = column.SortMode
+        If e.Button <> MouseButtons.Left Then column.SortMode = DataGridViewColumnSortMode.NotSortable
+        MyBase.OnColumnHeaderMouseClick(e)
+        column.SortMode = sortMode
     End Sub
 
 End Class

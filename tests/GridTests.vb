@@ -84,6 +84,16 @@ Public Class GridTests
         Assert.NotEqual(150, Form.DGV_DXFout.Columns(2).Width)
         Assert.Equal({40, 40}, Form.DGV_DXFout.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Height))
 
+        ' A click on a cell shows its column's width and its row's height, and changes no size
+        SelectCells(0, 0)
+        Form.Nud_Width.Value = 88
+        Form.Nud_Height.Value = 28
+        Dim point As Drawing.Point = Form.DGV_DXFout.PointToScreen(Form.DGV_DXFout.GetCellDisplayRectangle(2, 1, False).Location + New Drawing.Size(5, 5))
+        XDoTool($"mousemove {point.X} {point.Y} click 1")
+        Assert.Equal({88, 150}, {Form.DGV_DXFout.Columns(0).Width, Form.DGV_DXFout.Columns(1).Width})
+        Assert.Equal({28, 40}, Form.DGV_DXFout.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Height))
+        Assert.Equal({CDec(Form.DGV_DXFout.Columns(2).Width), 40D}, {Form.Nud_Width.Value, Form.Nud_Height.Value})
+
         ClickHeader(1)
         Assert.Equal({False, True, False}, Enumerable.Range(0, 3).Select(Function(c) Form.DGV_DXFout(c, 1).Selected))
         Assert.Equal(150D, Form.Nud_Width.Value)
@@ -168,6 +178,16 @@ Public Class GridTests
         XDoTool("key Escape")
         Assert.Equal({2, 1}, {Form.DGV_Object.CurrentCell.ColumnIndex, Form.DGV_Object.CurrentCell.RowIndex})
         Assert.Equal(1, Form.DGV_Object.SelectedCells.Count)
+
+        ' A right click on a column header or a row header opens the menu and changes nothing
+        For Each header As Drawing.Point In {New Drawing.Point(Form.DGV_Object.GetColumnDisplayRectangle(3, False).X + 5, 5), New Drawing.Point(5, Form.DGV_Object.GetRowDisplayRectangle(0, False).Y + 5)}
+            RightClick(Form.DGV_Object, header)
+            Assert.True(Form.ContextMenuStrip1.Visible)
+            XDoTool("key Escape")
+            Assert.Equal({2, 1}, {Form.DGV_Object.CurrentCell.ColumnIndex, Form.DGV_Object.CurrentCell.RowIndex})
+            Assert.Equal(1, Form.DGV_Object.SelectedCells.Count)
+            Assert.True(Form.Btn_Clipboard.Enabled AndAlso Form.Btn_CsvAll.Enabled AndAlso Form.Btn_CsvSelect.Enabled)
+        Next
     End Sub
 
     <Fact>
