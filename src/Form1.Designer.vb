@@ -654,6 +654,7 @@ Partial Class Form1
         Nud_Retsu.Location = New Point(6, 399)
         Nud_Retsu.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Nud_Retsu.Name = "Nud_Retsu"
+        Nud_Retsu.MinimumSize = New Size(47, 23)
         Nud_Retsu.Size = New Size(47, 23)
         Nud_Retsu.TabIndex = 1
         Nud_Retsu.TabStop = False
@@ -1151,6 +1152,7 @@ Partial Class Form1
         Nud_Height.Maximum = New Decimal(New Integer() {999, 0, 0, 0})
         Nud_Height.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Nud_Height.Name = "Nud_Height"
+        Nud_Height.MinimumSize = New Size(50, 23)
         Nud_Height.Size = New Size(50, 23)
         Nud_Height.TabIndex = 2
         Nud_Height.TabStop = False
@@ -1163,6 +1165,7 @@ Partial Class Form1
         Nud_Width.Maximum = New Decimal(New Integer() {999, 0, 0, 0})
         Nud_Width.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Nud_Width.Name = "Nud_Width"
+        Nud_Width.MinimumSize = New Size(50, 23)
         Nud_Width.Size = New Size(50, 23)
         Nud_Width.TabIndex = 2
         Nud_Width.TabStop = False
@@ -1231,6 +1234,7 @@ Partial Class Form1
         ' ToolStrip2
         ' 
         ToolStrip2.Items.AddRange(New ToolStripItem() {Btn_Paste, Btn_Clear, ToolStripSeparator4, Btn_DXFout, ToolStripSeparator5, Btn_AlignL, Btn_AlignC, Btn_AlignR, ToolStripSeparator6, ToolStripLabel1, ToolStripLabel2, ToolStripSeparator7, ToolStripLabel3, Txt_LayerMoji, ToolStripLabel4, Txt_LayerLine})
+        ToolStrip2.Font = New Font("Yu Gothic UI", 9F, FontStyle.Regular, GraphicsUnit.Point, CByte(128))
         ToolStrip2.Location = New Point(3, 3)
         ToolStrip2.Name = "ToolStrip2"
         ToolStrip2.Size = New Size(1281, 55)
@@ -1351,6 +1355,7 @@ Partial Class Form1
         ' 
         Txt_LayerMoji.BorderStyle = BorderStyle.FixedSingle
         Txt_LayerMoji.Name = "Txt_LayerMoji"
+        Txt_LayerMoji.TextBox.MinimumSize = New Size(100, 0)
         Txt_LayerMoji.Size = New Size(100, 55)
         ' 
         ' ToolStripLabel4
@@ -1365,6 +1370,7 @@ Partial Class Form1
         ' 
         Txt_LayerLine.BorderStyle = BorderStyle.FixedSingle
         Txt_LayerLine.Name = "Txt_LayerLine"
+        Txt_LayerLine.TextBox.MinimumSize = New Size(100, 0)
         Txt_LayerLine.Size = New Size(100, 55)
         ' 
         ' TabPage5

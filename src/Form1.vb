@@ -65,6 +65,11 @@ Partial Public Class Form1
         ToolStrip2.Items.Insert(11, ToolStripControlHost5)
         ToolStrip2.Items.Insert(13, ToolStripControlHost6)
         ToolStrip2.Items.Insert(15, ToolStripControlHost7)
+        ' Mono docks a NumericUpDown's number box over its arrows; at the front of the docking order
+        ' it stands beside them, as on .NET, and its centred number shows whole.
+        For Each box As NumericUpDown In {Nud_Retsu, Nud_Width, Nud_Height}
+            box.Controls.OfType(Of TextBox)().First().BringToFront()
+        Next
 
         'Cadバージョン関連、ビルド日を取得
         Dim fileInfo As FileInfo = New FileInfo(AppDomain.CurrentDomain.BaseDirectory & "\ClickGET.exe")

@@ -36,6 +36,11 @@ Public Class StartTests
         Assert.True(Form.Chk_SaveAs.Checked)
         Assert.False(Form.Chk_CadOpen.Checked)
         Assert.Equal({"TEXT", "LINE", "2025"}, {Form.Txt_LayerMoji.Text, Form.Txt_LayerLine.Text, Form.Txt_Ver.Text})
+
+        ' The boxes on the toolbars keep the widths their code gives, numbers beside the arrows, captions whole
+        Assert.Equal({47, 50, 50, 100, 100}, {Form.Nud_Retsu.Width, Form.Nud_Width.Width, Form.Nud_Height.Width, Form.Txt_LayerMoji.TextBox.Width, Form.Txt_LayerLine.TextBox.Width})
+        Assert.All({Form.Nud_Retsu, Form.Nud_Width, Form.Nud_Height}, Sub(box) Assert.True(box.Controls.OfType(Of TextBox)().First().Right <= box.Controls.Cast(Of Control)().First(Function(c) TypeOf c IsNot TextBox).Left))
+        Assert.All({Form.Chk_CadOpen, Form.Chk_SaveAs, Form.Chk_AutoWidth}, Sub(box) Assert.True(box.GetPreferredSize(Drawing.Size.Empty).Width <= box.Width AndAlso box.GetPreferredSize(Drawing.Size.Empty).Height <= box.Height, box.Name))
     End Sub
 
     <Fact>
