@@ -510,8 +510,11 @@ Partial Public Class Form1
                 BackgroundWorker1.ReportProgress(row_T)
                 ' Cells are looked up by column name, so the header text change to テキスト does not
                 ' affect this lookup.
-                DGV_Object.Rows(row_T).Cells("対象").Value = DGV_Seachtext.Rows(Margin_Text).Cells("テキスト").Value
-                DGV_Object.Rows(row_T).Cells("対象").Style.BackColor = Color.Lavender
+                ' UI スレッドで処理を実行する
+                Me.Invoke(Sub()
+                              DGV_Object.Rows(row_T).Cells("対象").Value = DGV_Seachtext.Rows(Margin_Text).Cells("テキスト").Value
+                              DGV_Object.Rows(row_T).Cells("対象").Style.BackColor = Color.Lavender
+                          End Sub)
             End If
 
         Next

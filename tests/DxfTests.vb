@@ -73,9 +73,13 @@ Public Class DxfTests
         LoadDxf(WriteDxf("POINT|10|0|20|0", "POINT|10|7|20|7", "POINT|10|20|20|0", "TEXT|10|3|20|4|40|1|1|A", "TEXT|10|6|20|8|40|1|1|B"))
         Form.Rbt_SortClick.Checked = True
         ShowType(4, "対象", "X", "Y", "Z")
+        ' Each result reaches the grid on the form's own thread
+        Dim offThread As New List(Of Boolean)
+        AddHandler Form.DGV_Object.CellValueChanged, Sub(sender, e) offThread.Add(Form.DGV_Object.InvokeRequired)
         Form.Btn_Link.PerformClick()
         WaitFor(Function() Not Form.Btn_Cancel.Enabled)
         Assert.Equal({"A", "B", "B"}, Column(Form.DGV_Object, "対象"))
+        Assert.Equal({False, False, False}, offThread)
         Assert.Equal("100%", Form.Lbl_Percentage.Text)
         Assert.Equal("【Text Link】 座標が近い「文字」オブジェクトとリンクしました。", Form.Lbl_Comment.Text)
     End Sub
