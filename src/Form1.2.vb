@@ -149,13 +149,13 @@ Partial Public Class Form1
                 ' ends with a comma.
                 If (j Mod Nud_Retsu.Value) = 0 Then
                     '「値,」
-                    sw.Write(ControlChars.Quote & (Me.DGV_Object.Rows(j - 1).Cells("テキスト").Value) _
+                    sw.Write(ControlChars.Quote & Replace(Me.DGV_Object.Rows(j - 1).Cells("テキスト").Value, ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) _
                              & ControlChars.Quote)
                     '改行
                     sw.Write(ControlChars.CrLf)
                 ElseIf (j Mod Nud_Retsu.Value) <> 0 Then
                     '「値,」
-                    sw.Write(ControlChars.Quote & (Me.DGV_Object.Rows(j - 1).Cells("テキスト").Value) _
+                    sw.Write(ControlChars.Quote & Replace(Me.DGV_Object.Rows(j - 1).Cells("テキスト").Value, ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) _
                              & ControlChars.Quote)
                     '区切り
                     sw.Write(","c)
@@ -182,23 +182,24 @@ Partial Public Class Form1
             ' Read errors are swallowed; whatever rows were read before the error are still bound
             ' to the grid.
             Try
-                Dim Layerparse As New TextFieldParser(bath, Enc)
-                Layerparse.TextFieldType = FieldType.Delimited
-                Layerparse.SetDelimiters(",")
+                Using Layerparse As New TextFieldParser(bath, Enc)
+                    Layerparse.TextFieldType = FieldType.Delimited
+                    Layerparse.SetDelimiters(",")
 
-                '空白文字のTriml無し
-                Layerparse.TrimWhiteSpace = False
-                '""のときのエスケープ
-                Layerparse.HasFieldsEnclosedInQuotes = True
+                    '空白文字のTriml無し
+                    Layerparse.TrimWhiteSpace = False
+                    '""のときのエスケープ
+                    Layerparse.HasFieldsEnclosedInQuotes = True
 
-                While Layerparse.EndOfData = False
-                    row = dt.NewRow()
-                    row.ItemArray = Layerparse.ReadFields()
+                    While Layerparse.EndOfData = False
+                        row = dt.NewRow()
+                        row.ItemArray = Layerparse.ReadFields()
 
-                    dt.Rows.Add(row)
-                End While
+                        dt.Rows.Add(row)
+                    End While
 
-                Layerparse.Close()
+                    Layerparse.Close()
+                End Using
 
             Catch ex As Exception
             End Try
@@ -240,13 +241,13 @@ Partial Public Class Form1
 
                 If (j Mod Nud_Retsu.Value) = 0 Then
                     '「値,」
-                    sw.Write(ControlChars.Quote & (Me.DGV_Object.Rows(j - 1).Cells("テキスト").Value) _
+                    sw.Write(ControlChars.Quote & Replace(Me.DGV_Object.Rows(j - 1).Cells("テキスト").Value, ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) _
                              & ControlChars.Quote)
                     '改行
                     sw.Write(ControlChars.CrLf)
                 ElseIf (j Mod Nud_Retsu.Value) <> 0 Then
                     '「値,」
-                    sw.Write(ControlChars.Quote & (Me.DGV_Object.Rows(j - 1).Cells("テキスト").Value) _
+                    sw.Write(ControlChars.Quote & Replace(Me.DGV_Object.Rows(j - 1).Cells("テキスト").Value, ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) _
                              & ControlChars.Quote)
                     '区切り
                     sw.Write(","c)
@@ -270,23 +271,24 @@ Partial Public Class Form1
             Dim row As DataRow
 
             Try
-                Dim Layerparse As New TextFieldParser(bath, Enc)
-                Layerparse.TextFieldType = FieldType.Delimited
-                Layerparse.SetDelimiters(",")
+                Using Layerparse As New TextFieldParser(bath, Enc)
+                    Layerparse.TextFieldType = FieldType.Delimited
+                    Layerparse.SetDelimiters(",")
 
-                '空白文字のTriml無し
-                Layerparse.TrimWhiteSpace = False
-                '""のときのエスケープ
-                Layerparse.HasFieldsEnclosedInQuotes = True
+                    '空白文字のTriml無し
+                    Layerparse.TrimWhiteSpace = False
+                    '""のときのエスケープ
+                    Layerparse.HasFieldsEnclosedInQuotes = True
 
-                While Layerparse.EndOfData = False
-                    row = dt.NewRow()
-                    row.ItemArray = Layerparse.ReadFields()
+                    While Layerparse.EndOfData = False
+                        row = dt.NewRow()
+                        row.ItemArray = Layerparse.ReadFields()
 
-                    dt.Rows.Add(row)
-                End While
+                        dt.Rows.Add(row)
+                    End While
 
-                Layerparse.Close()
+                    Layerparse.Close()
+                End Using
 
             Catch ex As Exception
             End Try
@@ -362,14 +364,14 @@ Partial Public Class Form1
             Dim csvContent As New StringBuilder()
 
             ' ヘッダー行の書き込み
-            Dim headerRow As IEnumerable(Of String) = RclickDGV.Columns.Cast(Of DataGridViewColumn)().Select(Function(column) column.HeaderText)
+            Dim headerRow As IEnumerable(Of String) = RclickDGV.Columns.Cast(Of DataGridViewColumn)().Select(Function(column) CsvField(column.HeaderText))
             csvContent.AppendLine(String.Join(",", headerRow))
 
             ' データ行の書き込み
             For Each row As DataGridViewRow In RclickDGV.Rows
                 ' Skip the placeholder row for new entries so no empty line is exported.
                 If Not row.IsNewRow Then
-                    Dim dataRow As IEnumerable(Of String) = row.Cells.Cast(Of DataGridViewCell)().Select(Function(cell) If(cell.Value IsNot Nothing, cell.Value.ToString(), ""))
+                    Dim dataRow As IEnumerable(Of String) = row.Cells.Cast(Of DataGridViewCell)().Select(Function(cell) CsvField(If(cell.Value IsNot Nothing, cell.Value.ToString(), "")))
                     csvContent.AppendLine(String.Join(",", dataRow))
                 End If
             Next
@@ -391,6 +393,12 @@ Partial Public Class Form1
         End If
 
     End Sub
+
+    ' A CSV field: quoted, with its quotes doubled, when it holds a comma, a quote or a line break.
+    Private Function CsvField(value As String) As String
+        If value.IndexOfAny({","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then Return value
+        Return ControlChars.Quote & value.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) & ControlChars.Quote
+    End Function
 
     Private Sub Btn_CsvSelect_Click(sender As Object, e As EventArgs) Handles Btn_CsvSelect.Click
 
@@ -424,34 +432,40 @@ Partial Public Class Form1
             System.Text.Encoding.RegisterProvider(System.Text.CodePagesEncodingProvider.Instance)
             Dim enc As Encoding = System.Text.Encoding.GetEncoding(932)
 
-            If clipboardData IsNot Nothing Then
-                ' クリップボード上のデータをストリームで取得
-                Dim csvdata As Object = clipboardData.GetData(DataFormats.CommaSeparatedValue)
+            Try
+                If clipboardData IsNot Nothing Then
+                    ' クリップボード上のデータをストリームで取得
+                    Dim csvdata As Object = clipboardData.GetData(DataFormats.CommaSeparatedValue)
 
-                ' The CSV format may come back as a stream or as a string, so both cases are
-                ' written out.
-                If TypeOf csvdata Is System.IO.MemoryStream Then
-                    Dim rawData As System.IO.MemoryStream = DirectCast(csvdata, System.IO.MemoryStream)
-                    Dim csvString As String = System.Text.Encoding.Default.GetString(rawData.ToArray())
-                    ' 例: 値を使用するか、ファイルへの書き込みなど
-                    Dim sw1 As New System.IO.StreamWriter(sfd.FileName, False, enc) '指定したパスに、指定したエンコードでファイルを作成
-                    sw1.WriteLine(csvString)
-                    'ファイルを閉じる
-                    sw1.Close()
+                    ' The CSV format may come back as a stream or as a string, so both cases are
+                    ' written out.
+                    If TypeOf csvdata Is System.IO.MemoryStream Then
+                        Dim rawData As System.IO.MemoryStream = DirectCast(csvdata, System.IO.MemoryStream)
+                        Dim csvString As String = System.Text.Encoding.Default.GetString(rawData.ToArray())
+                        ' 例: 値を使用するか、ファイルへの書き込みなど
+                        Using sw1 As New System.IO.StreamWriter(sfd.FileName, False, enc) '指定したパスに、指定したエンコードでファイルを作成
+                            sw1.WriteLine(csvString)
+                            'ファイルを閉じる
+                            sw1.Close()
+                        End Using
 
-                ElseIf TypeOf csvdata Is String Then
-                    ' データがテキスト形式の場合
-                    Dim csvString As String = DirectCast(csvdata, String)
+                    ElseIf TypeOf csvdata Is String Then
+                        ' データがテキスト形式の場合
+                        Dim csvString As String = DirectCast(csvdata, String)
 
-                    ' 例: 値を使用するか、ファイルへの書き込みなど
-                    Dim sw1 As New System.IO.StreamWriter(sfd.FileName, False, enc) '指定したパスに、指定したエンコードでファイルを作成
-                    sw1.WriteLine(csvString)
+                        ' 例: 値を使用するか、ファイルへの書き込みなど
+                        Using sw1 As New System.IO.StreamWriter(sfd.FileName, False, enc) '指定したパスに、指定したエンコードでファイルを作成
+                            sw1.WriteLine(csvString)
 
-                    'ファイルを閉じる
-                    sw1.Close()
+                            'ファイルを閉じる
+                            sw1.Close()
+                        End Using
 
+                    End If
                 End If
-            End If
+            Catch ex As Exception
+                MessageBox.Show($"Error saving file: {ex.Message}")
+            End Try
 
         End If
 
@@ -531,9 +545,11 @@ Handles DGV_Seachtext.RowPostPaint, DGV_Object.RowPostPaint, DGV_DXFout.RowPostP
 TextFormatFlags.Right Or TextFormatFlags.VerticalCenter
         ' Row numbers start at 1. All three grids use DGV_Object's header width for the drawing
         ' area.
-        TextRenderer.DrawText(e.Graphics, (e.RowIndex + 1).ToString(),
-            New Font("Meiryo UI", 9.0F), rect,
-            e.InheritedRowStyle.ForeColor, flags)
+        Using font As New Font("Meiryo UI", 9.0F)
+            TextRenderer.DrawText(e.Graphics, (e.RowIndex + 1).ToString(),
+                font, rect,
+                e.InheritedRowStyle.ForeColor, flags)
+        End Using
     End Sub
 
 #End Region

@@ -85,19 +85,19 @@ Partial Public Class Form1
                     ' With columns 100 and 80, the second column has mjx = 180, so centred text
                     ' sits at x = 140, left text at 105 and right text at 175. A row of height 20
                     ' starting at mjy = 0 puts text at y = -10.
-                    Dim text1 As New Entities.Text(DGV_DXFout.Item(y, cy).Value.ToString(), New Vector2(mjx - DGV_DXFout.Columns(y).Width * 0.5, mjy - DGV_DXFout.Rows(cy).Height / 2), DGV_DXFout.Font.Size, New Tables.TextStyle("ＭＳ ゴシック", "MS Gothic.ttf")) _
+                    Dim text1 As New Entities.Text(System.Convert.ToString(DGV_DXFout.Item(y, cy).Value), New Vector2(mjx - DGV_DXFout.Columns(y).Width * 0.5, mjy - DGV_DXFout.Rows(cy).Height / 2), DGV_DXFout.Font.Size, New Tables.TextStyle("ＭＳ ゴシック", "MS Gothic.ttf")) _
                     With {.Layer = New Tables.Layer(Txt_LayerMoji.Text)}
                     text1.Layer.Color.Index = 7
                     text1.Alignment = TextAlignment.MiddleCenter
                     doc.Entities.Add(text1)
                 ElseIf DGV_DXFout.Item(y, cy).Style.Alignment = DataGridViewContentAlignment.MiddleLeft Then
-                    Dim text1 As New Entities.Text(DGV_DXFout.Item(y, cy).Value.ToString(), New Vector2(mjx - (DGV_DXFout.Columns(y).Width - 5), mjy - DGV_DXFout.Rows(cy).Height / 2), DGV_DXFout.Font.Size, New Tables.TextStyle("ＭＳ ゴシック", "MS Gothic.ttf")) _
+                    Dim text1 As New Entities.Text(System.Convert.ToString(DGV_DXFout.Item(y, cy).Value), New Vector2(mjx - (DGV_DXFout.Columns(y).Width - 5), mjy - DGV_DXFout.Rows(cy).Height / 2), DGV_DXFout.Font.Size, New Tables.TextStyle("ＭＳ ゴシック", "MS Gothic.ttf")) _
                     With {.Layer = New Tables.Layer(Txt_LayerMoji.Text)}
                     text1.Layer.Color.Index = 7
                     text1.Alignment = TextAlignment.MiddleLeft
                     doc.Entities.Add(text1)
                 ElseIf DGV_DXFout.Item(y, cy).Style.Alignment = DataGridViewContentAlignment.MiddleRight Then
-                    Dim text1 As New Entities.Text(DGV_DXFout.Item(y, cy).Value.ToString(), New Vector2(mjx - 5, mjy - DGV_DXFout.Rows(cy).Height / 2), DGV_DXFout.Font.Size, New Tables.TextStyle("ＭＳ ゴシック", "MS Gothic.ttf")) _
+                    Dim text1 As New Entities.Text(System.Convert.ToString(DGV_DXFout.Item(y, cy).Value), New Vector2(mjx - 5, mjy - DGV_DXFout.Rows(cy).Height / 2), DGV_DXFout.Font.Size, New Tables.TextStyle("ＭＳ ゴシック", "MS Gothic.ttf")) _
                     With {.Layer = New Tables.Layer(Txt_LayerMoji.Text)}
                     text1.Layer.Color.Index = 7
                     text1.Alignment = TextAlignment.MiddleRight
@@ -373,10 +373,11 @@ Partial Public Class Form1
                 ' command-line entry. This output path must match the one MakeLogfileAsync loads.
                 SendAcadCommand("FILEDIA" + vbCr + "0" + vbCr + "DXFOUT" + vbCr + Application.StartupPath + "\DXF\Output.dxf" + vbCr + "O" + vbCr + "P" + vbCr + vbCr + "V" + vbCr + "2010" + vbCr + "16" + vbCr + "FILEDIA" + vbCr + "1" + vbCr + "SNAPMODE" + vbCr + "0" + vbCr)
                 Get_Flag = 0
-                ' This blocks the UI thread for one second. The DXF is loaded right after, so if
-                ' the CAD program has not finished writing it, the load reads a stale or missing
-                ' file.
-                Thread.Sleep(1000) '1000ミリ秒＝1秒処理を停止
+                ' The CAD writes the file in its own time: wait a second at a time, with the UI
+                ' running, until it stands whole.
+                Do
+                    Await Task.Delay(1000) '1000ミリ秒＝1秒待つ
+                Loop Until DxfWritten(Application.StartupPath + "\DXF\Output.dxf")
                 Me.Btn_Stop.Enabled = False
 
                 Await MakeLogfileAsync()
@@ -393,6 +394,16 @@ Partial Public Class Form1
         End If
 
     End Sub
+
+    ' True once the CAD has written the whole DXF file, which ends with EOF; until then it may be
+    ' missing, short or locked.
+    Private Function DxfWritten(path As String) As Boolean
+        Try
+            Return File.ReadAllText(path).TrimEnd().EndsWith("EOF")
+        Catch ex As IOException
+            Return False
+        End Try
+    End Function
 
     Private Async Function MakeLogfileAsync() As Task
         Dim oDoc As DxfDocument = DxfDocument.Load(System.AppDomain.CurrentDomain.BaseDirectory + "DXF\Output.dxf")

@@ -24,6 +24,11 @@ Partial Public Class Form1
         Dim DxfLoad As DxfDocument
         If dlg.ShowDialog() = DialogResult.OK Then
             DxfLoad = DxfDocument.Load(dlg.FileName)
+            ' Load gives Nothing for a DXF version the library does not read (before AutoCAD 2000).
+            If DxfLoad Is Nothing Then
+                MessageBox.Show("DXFファイルを読み込めませんでした。")
+                Return
+            End If
             ' On .NET 8, code page 932 (Shift-JIS) is only available after this provider is
             ' registered. Without it, GetEncoding throws.
             Encoding.RegisterProvider(CodePagesEncodingProvider.Instance)

@@ -90,7 +90,7 @@ Partial Public Class Form1
                 Dim line As String = $"{ent.CodeName}_{count:0000000}," +
                                      $"{Math.Round(ent.Position.X, 3):F3}," +
                                      $"{Math.Round(ent.Position.Y, 3):F3}," +
-                                     $"""{ent.Value}"""
+                                     $"""{ent.Value.Replace("""", """""")}"""
                 ' 書き込み
                 Await sw.WriteLineAsync(line)
 
@@ -117,7 +117,7 @@ Partial Public Class Form1
                 Dim line As String = $"{ent.CodeName}_{count:0000000}," +
                                      $"{Math.Round(ent.Position.X, 3):F3}," +
                                      $"{Math.Round(ent.Position.Y, 3):F3}," +
-                                     $"""{tempText}"""
+                                     $"""{tempText.Replace("""", """""")}"""
                 ' 書き込み
                 Await sw.WriteLineAsync(line)
 

@@ -177,38 +177,39 @@ Partial Public Class Form1
 
             ' The parser opens the file on its own, so its first ReadFields call below skips the
             ' count line that sr already read.
-            Dim parser As New TextFieldParser(filePath, enc)
+            Using parser As New TextFieldParser(filePath, enc)
 
-            ' Set the TextFieldParser properties
-            parser.TextFieldType = FieldType.Delimited
-            parser.SetDelimiters(",")
-            ' Text keeps its leading and trailing spaces as written.
-            parser.TrimWhiteSpace = False
-            ' A quoted text field may contain commas without being split.
-            parser.HasFieldsEnclosedInQuotes = True
+                ' Set the TextFieldParser properties
+                parser.TextFieldType = FieldType.Delimited
+                parser.SetDelimiters(",")
+                ' Text keeps its leading and trailing spaces as written.
+                parser.TrimWhiteSpace = False
+                ' A quoted text field may contain commas without being split.
+                parser.HasFieldsEnclosedInQuotes = True
 
-            ' Skip the header row
-            parser.ReadFields()
+                ' Skip the header row
+                parser.ReadFields()
 
-            ' Read the file line by line
-            While Not parser.EndOfData
+                ' Read the file line by line
+                While Not parser.EndOfData
 
-                ' Get the fields in the current line
-                Dim row = dt.NewRow()
-                ' Fields fill the columns by position: target, X, Y, text.
-                row.ItemArray = parser.ReadFields()
+                    ' Get the fields in the current line
+                    Dim row = dt.NewRow()
+                    ' Fields fill the columns by position: target, X, Y, text.
+                    row.ItemArray = parser.ReadFields()
 
-                ' Add the row to the DataTable
-                dt.Rows.Add(row)
+                    ' Add the row to the DataTable
+                    dt.Rows.Add(row)
 
-                ' プログレスバーの更新
-                rowIndex += 1
-                ' rowIndex counts data rows only, not the count line.
-                UpdateProgressBar(rowIndex)
+                    ' プログレスバーの更新
+                    rowIndex += 1
+                    ' rowIndex counts data rows only, not the count line.
+                    UpdateProgressBar(rowIndex)
 
-            End While
+                End While
 
-            parser.Close()
+                parser.Close()
+            End Using
         End Using
 
     End Function

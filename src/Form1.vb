@@ -199,6 +199,8 @@ Partial Public Class Form1
     Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged
         Fresh()
         Dim asm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly() ' 自身のアセンブリを取得
+        ' Each branch below shows a new icon; the one it replaces is let go.
+        If Pic_CadState.Image IsNot Nothing Then Pic_CadState.Image.Dispose()
         If TextBox1.Text = "" Then
             Lbl_CadState2.Text = "CAD not found"
             Pic_CadState.Image = New Bitmap(asm.GetManifestResourceStream("ClickGET.IJCad_g.png"))
@@ -402,6 +404,8 @@ Partial Public Class Form1
 
     '単純紐リンク処理
     Private Sub Btn_Link_Click(sender As Object, e As EventArgs) Handles Btn_Link.Click
+        ' A link still running keeps its tables and its worker.
+        If BackgroundWorker1.IsBusy Then Return
         ' On .NET 8, code page 932 is available only after registering this provider. Without it,
         ' GetEncoding(932) throws.
         Encoding.RegisterProvider(CodePagesEncodingProvider.Instance)
@@ -426,28 +430,29 @@ Partial Public Class Form1
             alldata_T.Columns.Add(New DataColumn("テキスト"))
 
             Try
-                Dim parser As New TextFieldParser(TextPath, sjisEnc)
-                ' 読み込む列に関する設定 
-                parser.TextFieldType = FieldType.Delimited
-                ' 読み込み時の区切り記号を設定 
-                Dim delimiter() As String = {","}
-                parser.SetDelimiters(delimiter)
-                ' Leading and trailing spaces inside labels are kept as part of the text.
-                parser.TrimWhiteSpace = False
-                ' 「"」で囲われたセルがあった場合、「"」を除去する
-                parser.HasFieldsEnclosedInQuotes = True
-                ' 先頭行をスキップする
-                parser.ReadFields()
-                ' 1行ずつテキストファイルを読み込み
-                Dim dr As DataRow
-                While Not parser.EndOfData
-                    dr = alldata_T.NewRow()
-                    ' Fields map in order to 対象, X, Y, テキスト, and X and Y must convert to Double.
-                    ' Any parse error ends reading, and rows added before it stay in the table.
-                    dr.ItemArray = parser.ReadFields()
-                    alldata_T.Rows.Add(dr)
-                End While
-                parser.Close()
+                Using parser As New TextFieldParser(TextPath, sjisEnc)
+                    ' 読み込む列に関する設定 
+                    parser.TextFieldType = FieldType.Delimited
+                    ' 読み込み時の区切り記号を設定 
+                    Dim delimiter() As String = {","}
+                    parser.SetDelimiters(delimiter)
+                    ' Leading and trailing spaces inside labels are kept as part of the text.
+                    parser.TrimWhiteSpace = False
+                    ' 「"」で囲われたセルがあった場合、「"」を除去する
+                    parser.HasFieldsEnclosedInQuotes = True
+                    ' 先頭行をスキップする
+                    parser.ReadFields()
+                    ' 1行ずつテキストファイルを読み込み
+                    Dim dr As DataRow
+                    While Not parser.EndOfData
+                        dr = alldata_T.NewRow()
+                        ' Fields map in order to 対象, X, Y, テキスト, and X and Y must convert to Double.
+                        ' Any parse error ends reading, and rows added before it stay in the table.
+                        dr.ItemArray = parser.ReadFields()
+                        alldata_T.Rows.Add(dr)
+                    End While
+                    parser.Close()
+                End Using
             Catch ex As Exception
             End Try
 
@@ -473,34 +478,36 @@ Partial Public Class Form1
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim row_T As Integer
         ' For every object row, scan all text rows and write the closest label into that row. Cost
-        ' grows as object rows times text rows.
-        For row_T = 0 To DGV_Object.RowCount - 1
-            Dim m_X As Double = DGV_Object.Rows(row_T).Cells("X").Value
-            Dim m_Y As Double = DGV_Object.Rows(row_T).Cells("Y").Value
-
+        ' grows as object rows times text rows. The grids are read, as written, on the UI thread.
+        For row_T = 0 To CInt(Me.Invoke(Function() DGV_Object.RowCount)) - 1
             Dim r_Distance As Double
             Dim Margin_Text As Integer
 
-            For rowR = 0 To DGV_Seachtext.RowCount - 1
-                Dim r_X As Double = DGV_Seachtext.Rows(rowR).Cells("X").Value
-                Dim r_Y As Double = DGV_Seachtext.Rows(rowR).Cells("Y").Value
-                ' Plain XY distance, ignoring Z. Object (0,0) and texts at (3,4) and (6,8) give 5
-                ' and 10, so text row 0 wins.
-                Dim Distance As Double = Math.Sqrt((r_X - m_X) ^ 2 + (r_Y - m_Y) ^ 2)
-                ' Seed the minimum from the first text row, so the comparison never starts from
-                ' the zero default of r_Distance.
-                If rowR = 0 Then
-                    r_Distance = Distance
-                    Margin_Text = rowR
-                End If
-                ' The comparison is strict, so on equal distances the earlier text row is kept.
-                If r_Distance > Distance Then
-                    r_Distance = Distance
-                    Margin_Text = rowR
-                End If
+            Me.Invoke(Sub()
+                          Dim m_X As Double = DGV_Object.Rows(row_T).Cells("X").Value
+                          Dim m_Y As Double = DGV_Object.Rows(row_T).Cells("Y").Value
+
+                          For rowR = 0 To DGV_Seachtext.RowCount - 1
+                              Dim r_X As Double = DGV_Seachtext.Rows(rowR).Cells("X").Value
+                              Dim r_Y As Double = DGV_Seachtext.Rows(rowR).Cells("Y").Value
+                              ' Plain XY distance, ignoring Z. Object (0,0) and texts at (3,4) and (6,8) give 5
+                              ' and 10, so text row 0 wins.
+                              Dim Distance As Double = Math.Sqrt((r_X - m_X) ^ 2 + (r_Y - m_Y) ^ 2)
+                              ' Seed the minimum from the first text row, so the comparison never starts from
+                              ' the zero default of r_Distance.
+                              If rowR = 0 Then
+                                  r_Distance = Distance
+                                  Margin_Text = rowR
+                              End If
+                              ' The comparison is strict, so on equal distances the earlier text row is kept.
+                              If r_Distance > Distance Then
+                                  r_Distance = Distance
+                                  Margin_Text = rowR
+                              End If
 
 
-            Next
+                          Next
+                      End Sub)
             ' キャンセルが要求された場合の対応
             If BackgroundWorker1.CancellationPending Then
                 e.Cancel = True

@@ -60,6 +60,29 @@ Public Class CadTests
             Assert.Equal(3, netDxf.DxfDocument.Load(output).Entities.All.Count)
             ShowType(0, "対象", "始点X", "始点Y", "始点Z", "終点X", "終点Y", "終点Z", "長さ", "角度")
             Assert.Equal({"2.000", "0.000"}, Column(Form.DGV_Object, "始点X"))
+            Form.Close()
+        End Using
+
+        ' A CAD slow to write the file: the window runs on, and reads the file once it is whole
+        Using windows As New CadWindows()
+            windows.Make(1, "IJCAD 2024 - [a.dxf]", 0)
+            windows.Make(2, "コマンドライン", 1)
+            windows.Make(3, "Control", 2)
+            windows.Make(4, "コマンド: ", 3)
+            StartForm()
+            WaitFor(Function() Form.Lbl_CadState2.Text = "Ready to GET!" AndAlso Form.Txt_CommandLine.Text = "コマンド: ")
+            Assert.Null(ClickSelect())
+            windows.Make(4, "オブジェクトを選択: ", 3)
+            WaitFor(Function() Form.Txt_CommandLine.Text = "オブジェクトを選択: ")
+            windows.Make(4, "コマンド: ", 3)
+            WaitFor(Function() Form.Txt_CommandLine.Text = "コマンド: ")
+            Dim dxf As String() = ReadShiftJis(WriteDxf(Drawing))
+            Pump(1500)
+            File.WriteAllLines(output, dxf.Take(dxf.Length \ 2))
+            Pump(1500)
+            File.WriteAllLines(output, dxf)
+            WaitFor(Function() Form.ListView1.Items(0).SubItems.Count > 1)
+            Assert.Equal({"3", "2", "0", "0", "0", "1", "0"}, Form.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text))
         End Using
     End Sub
 

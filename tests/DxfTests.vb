@@ -14,6 +14,22 @@ Public Class DxfTests
     <Fact>
     Public Sub DxfLoadCountsEachTypeAndWritesItsFile()
         StartForm()
+        ' A file older than AutoCAD 2000, which the library does not read, is refused
+        Dim older As String = WriteDxf("POINT|10|1|20|2")
+        IO.File.WriteAllText(older, IO.File.ReadAllText(older).Replace("AC1015", "AC1009"))
+        Dim message As String = Nothing
+        Answer(Sub(dialog)
+                   ChooseFile(dialog, older)
+                   Answer(Sub(box)
+                              message = MessageText(box)
+                              box.Close()
+                          End Sub)
+               End Sub)
+        Form.Btn_DXFLoad.PerformClick()
+        WaitFor(Function() message IsNot Nothing)
+        Assert.Equal("DXFファイルを読み込めませんでした。", message)
+        Assert.Equal(1, Form.ListView1.Items(0).SubItems.Count)
+
         LoadDxf(WriteDxf(Drawing))
         Assert.Equal({"2", "1", "1", "2", "2", "2", "1"}, Form.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text))
         Assert.All(Form.ListView1.Items.Cast(Of ListViewItem)(), Sub(i) Assert.True(i.Font.Bold AndAlso i.ForeColor = System.Drawing.Color.Blue))
@@ -77,6 +93,8 @@ Public Class DxfTests
         Dim offThread As New List(Of Boolean)
         AddHandler Form.DGV_Object.CellValueChanged, Sub(sender, e) offThread.Add(Form.DGV_Object.InvokeRequired)
         Form.Btn_Link.PerformClick()
+        ' A second click while the link runs leaves it running
+        Form.Btn_Link.PerformClick()
         WaitFor(Function() Not Form.Btn_Cancel.Enabled)
         Assert.Equal({"A", "B", "B"}, Column(Form.DGV_Object, "対象"))
         Assert.Equal({False, False, False}, offThread)
@@ -99,19 +117,19 @@ Public Class DxfTests
     <Fact>
     Public Sub TableConvLaysTextsOutInRowsOfTheColumnCount()
         StartForm()
-        LoadDxf(WriteDxf(Enumerable.Range(0, 7).Select(Function(i) $"TEXT|10|{i Mod 3}|20|{-(i \ 3)}|40|1|1|t{i + 1}").
-                         Concat({"MTEXT|10|0|20|0|40|1|1|a\Pb", "MTEXT|10|1|20|0|40|1|1|c"}).ToArray()))
+        LoadDxf(WriteDxf(Enumerable.Range(0, 7).Select(Function(i) $"TEXT|10|{i Mod 3}|20|{-(i \ 3)}|40|1|1|t{i + 1}{If(i = 1, """", "")}").
+                         Concat({"MTEXT|10|0|20|0|40|1|1|a\Pb", "MTEXT|10|1|20|0|40|1|1|""c"""}).ToArray()))
         Form.Rbt_SortY.Checked = True
         ShowType(5, "対象", "X", "Y", "テキスト")
         Form.Nud_Retsu.Value = 3
         Form.Btn_Table.PerformClick()
-        Assert.Equal({"t1,t2,t3", "t4,t5,t6", "t7,,"}, Rows(Form.DGV_Seachtext))
+        Assert.Equal({"t1,t2"",t3", "t4,t5,t6", "t7,,"}, Rows(Form.DGV_Seachtext))
         Form.Nud_Retsu.Value = 2
-        Assert.Equal({"t1,t2", "t3,t4", "t5,t6", "t7,"}, Rows(Form.DGV_Seachtext))
+        Assert.Equal({"t1,t2""", "t3,t4", "t5,t6", "t7,"}, Rows(Form.DGV_Seachtext))
 
         ShowType(6, "対象", "X", "Y", "テキスト")
         Form.Btn_Table.PerformClick()
-        Assert.Equal({"a" & vbCrLf & "b,c"}, Rows(Form.DGV_Seachtext))
+        Assert.Equal({"a" & vbCrLf & "b,""c"""}, Rows(Form.DGV_Seachtext))
     End Sub
 
     Private Shared Function Rows(grid As DataGridView) As String()

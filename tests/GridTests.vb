@@ -134,12 +134,18 @@ Public Class GridTests
         Answer(Sub(dialog) ChooseFile(dialog, saveAs))
         Form.Btn_DXFout.PerformClick()
         Assert.Equal(4, netDxf.DxfDocument.Load(saveAs).Entities.Texts.Count)
+
+        ' A row shorter than the first leaves empty cells, drawn as empty texts
+        Paste("x" & vbTab & "y" & vbCrLf & "z")
+        Form.Chk_SaveAs.Checked = False
+        Form.Btn_DXFout.PerformClick()
+        Assert.Equal({"x", "y", "z", ""}, netDxf.DxfDocument.Load(file).Entities.Texts.Select(Function(t) t.Value))
     End Sub
 
     <Fact>
     Public Sub GridMenuCopiesAndSavesCsv()
         StartForm()
-        LoadDxf(WriteDxf("POINT|10|1|20|2", "POINT|10|3|20|4"))
+        LoadDxf(WriteDxf("POINT|10|1|20|2", "POINT|10|3|20|4", "MTEXT|10|5|20|5|40|1|1|a,b\P""c"""))
         ShowType(4, "対象", "X", "Y", "Z")
         Form.Btn_Link.PerformClick()
         RightClick(Form.DGV_Seachtext, New Drawing.Point(100, 100))
@@ -167,6 +173,16 @@ Public Class GridTests
         Answer(Sub(dialog) ChooseFile(dialog, selection))
         Form.Btn_CsvSelect.PerformClick()
         Assert.Equal("4.000,0.000", ReadShiftJis(selection)(0).TrimEnd())
+
+        ' A value with a comma, a line break or quotes stands quoted in the CSV of all
+        ShowType(6, "対象", "X", "Y", "テキスト")
+        all = Path.Combine(Here, $"all-{Guid.NewGuid():N}.csv")
+        Answer(Sub(dialog)
+                   ChooseFile(dialog, all)
+                   Answer(Sub(message) message.Close())
+               End Sub)
+        Form.Btn_CsvAll.PerformClick()
+        Assert.Equal({"対象,X,Y,テキスト", "MTEXT_0000001,5,5,""a,b", """""c"""""""}, ReadShiftJis(all))
     End Sub
 
     <Fact>

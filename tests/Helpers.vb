@@ -86,10 +86,10 @@ Public MustInherit Class FormTest
         DirectCast(dialog.AcceptButton, Button).PerformClick()
     End Sub
 
-    ' Writes an R12 DXF in Shift-JIS of the given entities, each "TYPE|code|value|code|value…"
+    ' Writes an AutoCAD 2000 DXF in Shift-JIS of the given entities, each "TYPE|code|value|code|value…"
     Public Shared Function WriteDxf(ParamArray entities As String()) As String
         Dim file As String = Path.Combine(Here, "drawing.dxf")
-        Dim lines As New List(Of String) From {"0", "SECTION", "2", "HEADER", "9", "$ACADVER", "1", "AC1009", "9", "$DWGCODEPAGE", "3", "ANSI_932", "0", "ENDSEC", "0", "SECTION", "2", "ENTITIES"}
+        Dim lines As New List(Of String) From {"0", "SECTION", "2", "HEADER", "9", "$ACADVER", "1", "AC1015", "9", "$DWGCODEPAGE", "3", "ANSI_932", "0", "ENDSEC", "0", "SECTION", "2", "ENTITIES"}
         For Each entity As String In entities
             lines.Add("0")
             lines.AddRange(entity.Split("|"c))

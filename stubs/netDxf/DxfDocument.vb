@@ -1,5 +1,6 @@
 ' Stand-in for the netDxf library (not served here): a drawing read from and written to an ASCII
-' DXF file. Load reads the ENTITIES section by group codes; Save writes a plain R12 (AC1009) file.
+' DXF file. Load reads the ENTITIES section by group codes, and gives Nothing for a version before
+' AutoCAD 2000 (AC1015), which the library does not read; Save writes a plain AC1015 file.
 Imports System.Globalization
 Imports System.IO
 Imports System.Text
@@ -43,6 +44,7 @@ Public Class DxfDocument
         ' The header is ASCII; it tells how the texts are encoded.
         Dim header As List(Of String()) = ReadPairs(Encoding.GetEncoding(28591).GetString(bytes))
         Dim enc As Encoding = New UTF8Encoding(False)
+        If String.CompareOrdinal(HeaderValue(header, "$ACADVER"), "AC1015") < 0 Then Return Nothing
         Dim page As String = HeaderValue(header, "$DWGCODEPAGE").ToUpperInvariant()
         If String.CompareOrdinal(HeaderValue(header, "$ACADVER"), "AC1021") < 0 AndAlso page.StartsWith("ANSI_") Then
             enc = Encoding.GetEncoding(CInt(page.Substring(5)))
@@ -148,7 +150,7 @@ Public Class DxfDocument
                              write(code, p.X) : write(code + 10, p.Y) : write(code + 20, p.Z)
                          End Sub
         write(0, "SECTION") : write(2, "HEADER")
-        write(9, "$ACADVER") : write(1, "AC1009")
+        write(9, "$ACADVER") : write(1, "AC1015")
         write(9, "$DWGCODEPAGE") : write(3, "ANSI_932")
         write(0, "ENDSEC")
 
