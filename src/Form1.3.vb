@@ -4,7 +4,6 @@ Imports System.IO
 Imports System.Text
 Imports System.Text.Encoding
 Imports FileIO = Microsoft.VisualBasic.FileIO
-Imports System.Threading
 Imports System.Runtime.InteropServices
 
 Partial Public Class Form1
