@@ -34,13 +34,13 @@ Partial Public Class Form1
             Encoding.RegisterProvider(CodePagesEncodingProvider.Instance)
             Dim sjisEnc As Encoding = Encoding.GetEncoding(932)
 
-            line0 = DxfLoad.Entities.Lines.Count
-            line1 = DxfLoad.Entities.Circles.Count
-            line2 = DxfLoad.Entities.Polylines2D.Count
-            line3 = DxfLoad.Entities.Arcs.Count
-            line4 = DxfLoad.Entities.Points.Count
-            line5 = DxfLoad.Entities.Texts.Count
-            line6 = DxfLoad.Entities.MTexts.Count
+            LineCount = DxfLoad.Entities.Lines.Count
+            CircleCount = DxfLoad.Entities.Circles.Count
+            PolylineCount = DxfLoad.Entities.Polylines2D.Count
+            ArcCount = DxfLoad.Entities.Arcs.Count
+            PointCount = DxfLoad.Entities.Points.Count
+            TextCount = DxfLoad.Entities.Texts.Count
+            MTextCount = DxfLoad.Entities.MTexts.Count
             ' The progress maximum counts each entity once. Every writer must call UpdateProgress
             ' exactly once per entity so the bar ends full.
             TotalEntities = DxfLoad.Entities.Lines.Count + DxfLoad.Entities.Circles.Count + DxfLoad.Entities.Polylines2D.Count + DxfLoad.Entities.Arcs.Count + DxfLoad.Entities.Points.Count + DxfLoad.Entities.Texts.Count + DxfLoad.Entities.MTexts.Count
@@ -72,26 +72,26 @@ Partial Public Class Form1
                 .Columns.Add("Object", 120, HorizontalAlignment.Center)
                 .Columns.Add("Data", 70, HorizontalAlignment.Right)
 
-                Dim columns = {"線分", "円", "ポリライン", "円弧", "点", "文字", "マルチテキスト"}
+                Dim names = {"線分", "円", "ポリライン", "円弧", "点", "文字", "マルチテキスト"}
                 ' The integer counts are converted to strings implicitly for the Data column.
-                Dim column As String() = {line0, line1, line2, line3, line4, line5, line6}
+                Dim counts As String() = {LineCount, CircleCount, PolylineCount, ArcCount, PointCount, TextCount, MTextCount}
 
-                For i = 0 To columns.Length - 1
-                    Dim listItem As New ListViewItem With {.Text = columns(i)}
-                    listItem.SubItems.Add(column(i))
+                For i = 0 To names.Length - 1
+                    Dim listItem As New ListViewItem With {.Text = names(i)}
+                    listItem.SubItems.Add(counts(i))
                     ListView1.Items.Add(listItem)
                     ListView1.Items(i).ImageIndex = i
                 Next
 
                 ' A nonzero count counts as True here. Types with zero entities keep the default
                 ' style.
-                If line0 Then ListView1.Items(0).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(0).ForeColor = Color.Blue                  '線分
-                If line1 Then ListView1.Items(1).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(1).ForeColor = Color.Blue                  '円
-                If line2 Then ListView1.Items(2).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(2).ForeColor = Color.Blue                  'ポリライン
-                If line3 Then ListView1.Items(3).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(3).ForeColor = Color.Blue                  '円弧
-                If line4 Then ListView1.Items(4).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(4).ForeColor = Color.Blue                  '点
-                If line5 Then ListView1.Items(5).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(5).ForeColor = Color.Blue                  '文字
-                If line6 Then ListView1.Items(6).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(6).ForeColor = Color.Blue                  'マルチテキスト
+                If LineCount Then ListView1.Items(0).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(0).ForeColor = Color.Blue                  '線分
+                If CircleCount Then ListView1.Items(1).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(1).ForeColor = Color.Blue                  '円
+                If PolylineCount Then ListView1.Items(2).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(2).ForeColor = Color.Blue                  'ポリライン
+                If ArcCount Then ListView1.Items(3).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(3).ForeColor = Color.Blue                  '円弧
+                If PointCount Then ListView1.Items(4).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(4).ForeColor = Color.Blue                  '点
+                If TextCount Then ListView1.Items(5).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(5).ForeColor = Color.Blue                  '文字
+                If MTextCount Then ListView1.Items(6).Font = New Font(Font.Name, Font.Size, FontStyle.Bold) : ListView1.Items(6).ForeColor = Color.Blue                  'マルチテキスト
 
             End With
 

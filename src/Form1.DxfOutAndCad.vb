@@ -414,13 +414,13 @@ Partial Public Class Form1
 
 
         ' DxfDocument内の各エンティティの数を計算
-        line0 = oDoc.Entities.Lines.Count() ' 線の数
-        line1 = oDoc.Entities.Circles.Count() ' 円の数
-        line2 = oDoc.Entities.Polylines2D.Count()
-        line3 = oDoc.Entities.Arcs.Count() ' 円弧の数
-        line4 = oDoc.Entities.Points.Count() ' 点の数
-        line5 = oDoc.Entities.Texts.Count() ' テキストの数
-        line6 = oDoc.Entities.MTexts.Count()
+        LineCount = oDoc.Entities.Lines.Count() ' 線の数
+        CircleCount = oDoc.Entities.Circles.Count() ' 円の数
+        PolylineCount = oDoc.Entities.Polylines2D.Count()
+        ArcCount = oDoc.Entities.Arcs.Count() ' 円弧の数
+        PointCount = oDoc.Entities.Points.Count() ' 点の数
+        TextCount = oDoc.Entities.Texts.Count() ' テキストの数
+        MTextCount = oDoc.Entities.MTexts.Count()
 
         ' 総エンティティ数と進捗状況を初期化
         TotalEntities = oDoc.Entities.Lines.Count() + oDoc.Entities.Circles.Count() + oDoc.Entities.Polylines2D.Count() + oDoc.Entities.Arcs.Count() + oDoc.Entities.Points.Count() + oDoc.Entities.Texts.Count() + oDoc.Entities.MTexts.Count()
@@ -444,10 +444,10 @@ Partial Public Class Form1
             .Columns.Add("Object", 120, HorizontalAlignment.Center)
             .Columns.Add("Data", 50, HorizontalAlignment.Right)
 
-            ' This order must match line0 to line6 and the Items(0) to Items(6) checks below.
+            ' This order must match LineCount to MTextCount and the Items(0) to Items(6) checks below.
             ' ImageIndex uses the same position.
             Dim rowDat1() As String = {"線分", "円", "ポリライン", "円弧", "点", "文字", "マルチテキスト"}
-            Dim rowDat2() As String = {line0, line1, line2, line3, line4, line5, line6}
+            Dim rowDat2() As String = {LineCount, CircleCount, PolylineCount, ArcCount, PointCount, TextCount, MTextCount}
             For cnt As Integer = 0 To rowDat1.Length - 1
                 Dim lvi As New ListViewItem With {.Text = rowDat1(cnt)}
                 lvi.SubItems.Add(rowDat2(cnt)) '同じ行、次の列のデータを追加
@@ -455,31 +455,31 @@ Partial Public Class Form1
                 .Items(cnt).ImageIndex = cnt
             Next
 
-            If line0 <> 0 Then
+            If LineCount <> 0 Then
                 .Items(0).Font = New Font(Font.Name, Font.Size, FontStyle.Bold)
                 .Items(0).ForeColor = System.Drawing.Color.Blue
             End If
-            If line1 <> 0 Then
+            If CircleCount <> 0 Then
                 .Items(1).Font = New Font(Font.Name, Font.Size, FontStyle.Bold)
                 .Items(1).ForeColor = System.Drawing.Color.Blue
             End If
-            If line2 <> 0 Then
+            If PolylineCount <> 0 Then
                 .Items(2).Font = New Font(Font.Name, Font.Size, FontStyle.Bold)
                 .Items(2).ForeColor = System.Drawing.Color.Blue
             End If
-            If line3 <> 0 Then
+            If ArcCount <> 0 Then
                 .Items(3).Font = New Font(Font.Name, Font.Size, FontStyle.Bold)
                 .Items(3).ForeColor = System.Drawing.Color.Blue
             End If
-            If line4 <> 0 Then
+            If PointCount <> 0 Then
                 .Items(4).Font = New Font(Font.Name, Font.Size, FontStyle.Bold)
                 .Items(4).ForeColor = System.Drawing.Color.Blue
             End If
-            If line5 <> 0 Then
+            If TextCount <> 0 Then
                 .Items(5).Font = New Font(Font.Name, Font.Size, FontStyle.Bold)
                 .Items(5).ForeColor = System.Drawing.Color.Blue
             End If
-            If line6 <> 0 Then
+            If MTextCount <> 0 Then
                 .Items(6).Font = New Font(Font.Name, Font.Size, FontStyle.Bold)
                 .Items(6).ForeColor = System.Drawing.Color.Blue
             End If

@@ -111,7 +111,7 @@ Partial Public Class Form1
         '種類がTEXT
         If Index = 5 Then
 
-            Dim bath As String = System.AppDomain.CurrentDomain.BaseDirectory & "\DXF\TEXT_Grid.txt"
+            Dim filePath As String = System.AppDomain.CurrentDomain.BaseDirectory & "\DXF\TEXT_Grid.txt"
 
             If Me.DGV_Object.RowCount = 0 Then
                 Lbl_Comment.Text = "【表形式】 「文字」オブジェクトがありません。"
@@ -122,16 +122,16 @@ Partial Public Class Form1
 
             Dim dt As DataTable
 
-            Dim DeriveCast = Me.DGV_Object.DataSource
+            Dim source = Me.DGV_Object.DataSource
             Dim Texttable As DataTable = Nothing
 
             'データソースの型をチェック
-            If TypeOf DeriveCast Is DataView Then
+            If TypeOf source Is DataView Then
                 '派生クラスの場合
-                Texttable = CType(DeriveCast, DataView).Table
-            ElseIf TypeOf DeriveCast Is DataTable Then
+                Texttable = CType(source, DataView).Table
+            ElseIf TypeOf source Is DataTable Then
                 '元のクラスの場合
-                Texttable = CType(DeriveCast, DataTable)
+                Texttable = CType(source, DataTable)
             End If
 
             '並び替え Y座標で降列 X座標で昇列
@@ -140,7 +140,7 @@ Partial Public Class Form1
 
             ' The file is overwritten on every call and then read back below, so it must be closed
             ' before the parser opens it.
-            Dim sw As New System.IO.StreamWriter(bath, False, Enc)
+            Dim sw As New System.IO.StreamWriter(filePath, False, Enc)
 
             For j As Integer = 1 To Me.DGV_Object.RowCount
 
@@ -182,23 +182,23 @@ Partial Public Class Form1
             ' Read errors are swallowed; whatever rows were read before the error are still bound
             ' to the grid.
             Try
-                Using Layerparse As New TextFieldParser(bath, Enc)
-                    Layerparse.TextFieldType = FieldType.Delimited
-                    Layerparse.SetDelimiters(",")
+                Using parser As New TextFieldParser(filePath, Enc)
+                    parser.TextFieldType = FieldType.Delimited
+                    parser.SetDelimiters(",")
 
                     '空白文字のTriml無し
-                    Layerparse.TrimWhiteSpace = False
+                    parser.TrimWhiteSpace = False
                     '""のときのエスケープ
-                    Layerparse.HasFieldsEnclosedInQuotes = True
+                    parser.HasFieldsEnclosedInQuotes = True
 
-                    While Layerparse.EndOfData = False
+                    While parser.EndOfData = False
                         row = dt.NewRow()
-                        row.ItemArray = Layerparse.ReadFields()
+                        row.ItemArray = parser.ReadFields()
 
                         dt.Rows.Add(row)
                     End While
 
-                    Layerparse.Close()
+                    parser.Close()
                 End Using
 
             Catch ex As Exception
@@ -209,7 +209,7 @@ Partial Public Class Form1
 
         ElseIf Index = 6 Then '種類MTEXT
 
-            Dim bath As String = System.AppDomain.CurrentDomain.BaseDirectory & "\DXF\MULTI_TEXT_Grid.txt"
+            Dim filePath As String = System.AppDomain.CurrentDomain.BaseDirectory & "\DXF\MULTI_TEXT_Grid.txt"
 
             If Me.DGV_Object.RowCount = 0 Then
                 Lbl_Comment.Text = "【表形式】 「マルチテキスト」オブジェクトがありません。"
@@ -220,22 +220,22 @@ Partial Public Class Form1
 
             Dim dt As DataTable
 
-            Dim DeriveCast2 = Me.DGV_Object.DataSource
-            Dim Texttable2 As DataTable = Nothing
+            Dim source = Me.DGV_Object.DataSource
+            Dim Texttable As DataTable = Nothing
 
             'データソースの型をチェック
-            If TypeOf DeriveCast2 Is DataView Then
+            If TypeOf source Is DataView Then
                 '派生クラスの場合
-                Texttable2 = CType(DeriveCast2, DataView).Table
-            ElseIf TypeOf DeriveCast2 Is DataTable Then
+                Texttable = CType(source, DataView).Table
+            ElseIf TypeOf source Is DataTable Then
                 '元のクラスの場合
-                Texttable2 = CType(DeriveCast2, DataTable)
+                Texttable = CType(source, DataTable)
             End If
 
             '並び替え Y座標で降列 X座標で昇列
-            Texttable2.DefaultView.Sort = "Y Desc , X Asc"
+            Texttable.DefaultView.Sort = "Y Desc , X Asc"
 
-            Dim sw As New System.IO.StreamWriter(bath, False, Enc)
+            Dim sw As New System.IO.StreamWriter(filePath, False, Enc)
 
             For j As Integer = 1 To Me.DGV_Object.RowCount
 
@@ -271,23 +271,23 @@ Partial Public Class Form1
             Dim row As DataRow
 
             Try
-                Using Layerparse As New TextFieldParser(bath, Enc)
-                    Layerparse.TextFieldType = FieldType.Delimited
-                    Layerparse.SetDelimiters(",")
+                Using parser As New TextFieldParser(filePath, Enc)
+                    parser.TextFieldType = FieldType.Delimited
+                    parser.SetDelimiters(",")
 
                     '空白文字のTriml無し
-                    Layerparse.TrimWhiteSpace = False
+                    parser.TrimWhiteSpace = False
                     '""のときのエスケープ
-                    Layerparse.HasFieldsEnclosedInQuotes = True
+                    parser.HasFieldsEnclosedInQuotes = True
 
-                    While Layerparse.EndOfData = False
+                    While parser.EndOfData = False
                         row = dt.NewRow()
-                        row.ItemArray = Layerparse.ReadFields()
+                        row.ItemArray = parser.ReadFields()
 
                         dt.Rows.Add(row)
                     End While
 
-                    Layerparse.Close()
+                    parser.Close()
                 End Using
 
             Catch ex As Exception

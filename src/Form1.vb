@@ -481,7 +481,7 @@ Partial Public Class Form1
         ' grows as object rows times text rows. The grids are read, as written, on the UI thread.
         For row_T = 0 To CInt(Me.Invoke(Function() DGV_Object.RowCount)) - 1
             Dim r_Distance As Double
-            Dim Margin_Text As Integer
+            Dim Nearest_Text As Integer
 
             Me.Invoke(Sub()
                           Dim m_X As Double = DGV_Object.Rows(row_T).Cells("X").Value
@@ -497,12 +497,12 @@ Partial Public Class Form1
                               ' the zero default of r_Distance.
                               If rowR = 0 Then
                                   r_Distance = Distance
-                                  Margin_Text = rowR
+                                  Nearest_Text = rowR
                               End If
                               ' The comparison is strict, so on equal distances the earlier text row is kept.
                               If r_Distance > Distance Then
                                   r_Distance = Distance
-                                  Margin_Text = rowR
+                                  Nearest_Text = rowR
                               End If
 
 
@@ -519,7 +519,7 @@ Partial Public Class Form1
                 ' affect this lookup.
                 ' UI スレッドで処理を実行する
                 Me.Invoke(Sub()
-                              DGV_Object.Rows(row_T).Cells("対象").Value = DGV_Seachtext.Rows(Margin_Text).Cells("テキスト").Value
+                              DGV_Object.Rows(row_T).Cells("対象").Value = DGV_Seachtext.Rows(Nearest_Text).Cells("テキスト").Value
                               DGV_Object.Rows(row_T).Cells("対象").Style.BackColor = Color.Lavender
                           End Sub)
             End If

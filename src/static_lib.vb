@@ -11,7 +11,7 @@ Namespace Global.static_lib
         ' 1 while the picked objects wait to be exported (Btn_Start → Txt_CommandLine_TextChanged)
         Public Get_Flag As Integer
         ' Object counts per type: 線分, 円, ポリライン, 円弧, 点, 文字, マルチテキスト
-        Public line0, line1, line2, line3, line4, line5, line6 As Integer
+        Public LineCount, CircleCount, PolylineCount, ArcCount, PointCount, TextCount, MTextCount As Integer
         ' The progress of writing the per-type files
         Public TotalEntities, ProcessedEntities As Integer
 
