@@ -25,14 +25,10 @@ Partial Public Class Form1
         Dim xn As Integer = 0
         Dim yn As Integer = 0
         For i As Integer = 0 To (DGV_DXFout.ColumnCount - 1)
-            Dim xns As Integer
-            xns = DGV_DXFout.Columns(i).Width
-            xn = xn + xns
+            xn = xn + DGV_DXFout.Columns(i).Width
         Next i
         For i As Integer = 0 To (DGV_DXFout.RowCount - 1)
-            Dim xns As Integer
-            xns = DGV_DXFout.Rows(i).Height
-            yn = yn + xns
+            yn = yn + DGV_DXFout.Rows(i).Height
         Next i
 
         '横線
@@ -47,9 +43,7 @@ Partial Public Class Form1
 
         Dim dpx1 As Integer = 0
         For i As Integer = 0 To (DGV_DXFout.ColumnCount - 1)
-            Dim xns As Integer
-            xns = DGV_DXFout.Columns(i).Width
-            dpx1 = dpx1 + xns
+            dpx1 = dpx1 + DGV_DXFout.Columns(i).Width
             Dim lineX As New Line(New Vector3(dpx1, 0, 0), New Vector3(dpx1, (yn * -1), 0)) With {.Layer = New Tables.Layer(Txt_LayerLine.Text)}
             lineX.Layer.Color.Index = 7
             doc.Entities.Add(lineX)
@@ -58,9 +52,7 @@ Partial Public Class Form1
         Dim dpy1 As Integer = 0
         For i As Integer = 0 To (DGV_DXFout.RowCount - 1)
 
-            Dim xns As Integer
-            xns = DGV_DXFout.Rows(i).Height
-            dpy1 = dpy1 + xns
+            dpy1 = dpy1 + DGV_DXFout.Rows(i).Height
             Dim lineY As New Line(New Vector3(0, (dpy1 * -1), 0),
                                   New Vector3(xn, (dpy1 * -1), 0)) With {.Layer = New Tables.Layer(Txt_LayerLine.Text)}
             lineY.Layer.Color.Index = 7
@@ -73,9 +65,7 @@ Partial Public Class Form1
 
         For k As Integer = 0 To (DGV_DXFout.RowCount - 1)
             For y As Integer = 0 To (DGV_DXFout.ColumnCount - 1)
-                Dim mjxns As Integer
-                mjxns = DGV_DXFout.Columns(y).Width
-                mjx = mjx + mjxns
+                mjx = mjx + DGV_DXFout.Columns(y).Width
 
                 ' Only MiddleCenter, MiddleLeft and MiddleRight cells produce text. A cell with
                 ' any other alignment, including an unset one, is left out of the drawing.
@@ -365,8 +355,7 @@ Partial Public Class Form1
             ' Get_Flag is cleared right after sending, so one prompt triggers one export.
             ' Lbl_Cadapp must hold the window handle as a decimal number, or Long.Parse throws.
             If Get_Flag = 1 Then
-                Dim aLong As Long = Long.Parse(Me.Lbl_Cadapp.Text)
-                AcadMainHandle = CType(aLong, IntPtr)
+                AcadMainHandle = New IntPtr(Long.Parse(Me.Lbl_Cadapp.Text))
                 ' FILEDIA 0 makes DXFOUT read its file name from the command line instead of a
                 ' dialog, and the sequence sets it back to 1 at the end. Each vbCr ends one
                 ' command-line entry. This output path must match the one MakeLogfileAsync loads.

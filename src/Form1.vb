@@ -266,8 +266,7 @@ Partial Public Class Form1
                 ' 1 marks point picking as active. The stop button resets it to 0.
                 Get_Flag = 1
                 'CAD情報を変数に渡す
-                Dim CadMainHandle_Long = Long.Parse(Lbl_Cadapp.Text)
-                AcadMainHandle = New IntPtr(CadMainHandle_Long)
+                AcadMainHandle = New IntPtr(Long.Parse(Lbl_Cadapp.Text))
                 'CADのコマンド処理に割り込んで取得処理発生
                 SendAcadCommand("SETVAR" & vbCr & "SNAPMODE" & vbCr & "0" & vbCr & "LASTPOINT" & vbCr & "123,456,789" & vbCr & "SELECT" & vbCr)
                 '↑CADサーバーにコマンドON SNAPMODE0の状態でSELECT
@@ -280,8 +279,7 @@ Partial Public Class Form1
 
 
     Private Sub Btn_Stop_Click(sender As Object, e As EventArgs) Handles Btn_Stop.Click
-        Dim CadMainHandle_Long = Long.Parse(Lbl_Cadapp.Text)
-        AcadMainHandle = New IntPtr(CadMainHandle_Long)
+        AcadMainHandle = New IntPtr(Long.Parse(Lbl_Cadapp.Text))
         SendAcadCommand("{ESC}") 'clickonの前にエスケープのタイミングを合わせる
         ' The first Escape goes to the CAD window handle; this one goes to whichever window has
         ' focus.
