@@ -111,7 +111,7 @@ Partial Public Class Form1
 
             For Each ent As MText In dxfLoad.Entities.MTexts
                 ' \P を書き込みし易いように改行に変換
-                Dim tempText As String = ent.Value.ToString().Replace("\P", vbNewLine)
+                Dim tempText As String = ent.Value.Replace("\P", vbNewLine)
 
                 ' 行データを作成
                 Dim line As String = $"{ent.CodeName}_{count:0000000}," +

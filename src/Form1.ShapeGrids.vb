@@ -3,7 +3,6 @@ Imports System.Drawing
 Imports IOPath = System.IO.Path
 Imports System.IO.MemoryMappedFiles
 Imports netDxf
-Imports System.Runtime.InteropServices.JavaScript.JSType
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.ToolBar
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Window
 Imports netDxf.Header
