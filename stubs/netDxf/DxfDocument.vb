@@ -44,9 +44,10 @@ Public Class DxfDocument
         ' The header is ASCII; it tells how the texts are encoded.
         Dim header As List(Of String()) = ReadPairs(Encoding.GetEncoding(28591).GetString(bytes))
         Dim enc As Encoding = New UTF8Encoding(False)
-        If String.CompareOrdinal(HeaderValue(header, "$ACADVER"), "AC1015") < 0 Then Return Nothing
+        Dim version As String = HeaderValue(header, "$ACADVER")
+        If String.CompareOrdinal(version, "AC1015") < 0 Then Return Nothing
         Dim page As String = HeaderValue(header, "$DWGCODEPAGE").ToUpperInvariant()
-        If String.CompareOrdinal(HeaderValue(header, "$ACADVER"), "AC1021") < 0 AndAlso page.StartsWith("ANSI_") Then
+        If String.CompareOrdinal(version, "AC1021") < 0 AndAlso page.StartsWith("ANSI_") Then
             enc = Encoding.GetEncoding(CInt(page.Substring(5)))
         End If
 
